@@ -1,0 +1,59 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents dBFSUpDown1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents dBFSUpDown3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents dBFSUpDown4 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents WavFileBrowseButton1 As System.Windows.Forms.Button
+    Friend WithEvents WavFileTextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents WavFileBrowseButton2 As System.Windows.Forms.Button
+    Friend WithEvents WavFileTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents WavFileBrowseButton3 As System.Windows.Forms.Button
+    Friend WithEvents WavFileTextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents WavFileBrowseButton4 As System.Windows.Forms.Button
+    Friend WithEvents WavFileTextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents WavFileClearButton1 As System.Windows.Forms.Button
+    Friend WithEvents WavFileClearButton2 As System.Windows.Forms.Button
+    Friend WithEvents WavFileClearButton3 As System.Windows.Forms.Button
+    Friend WithEvents WavFileClearButton4 As System.Windows.Forms.Button
+    Friend WithEvents EncoderCalButton1 As System.Windows.Forms.Button
+    Friend WithEvents DecoderCalButton32 As System.Windows.Forms.Button
+    Friend WithEvents DecoderCalButton3 As System.Windows.Forms.Button
+    Friend WithEvents EncoderCalButton2 As System.Windows.Forms.Button
+    Friend WithEvents EncoderCalValueTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents DecoderCalValueTextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents StartCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ClearButton As System.Windows.Forms.Button
+    Friend WithEvents MobileInCalButton As System.Windows.Forms.Button
+    Friend WithEvents MISpeechCalButton As System.Windows.Forms.Button
+    Friend WithEvents GenFiltCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents GenFiltTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents GenFiltBrowseButton As System.Windows.Forms.Button
+    Friend WithEvents GenFiltBrowseButton1 As System.Windows.Forms.Button
+    Friend WithEvents GenFiltTextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents GenFiltCheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents AnFiltBrowseButton1 As System.Windows.Forms.Button
+    Friend WithEvents AnFiltTextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents AnFiltCheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents AnFiltBrowseButton2 As System.Windows.Forms.Button
+    Friend WithEvents AnFiltTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents AnFiltCheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents UplinkIOSpeechCalButton As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton16 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton26 As System.Windows.Forms.RadioButton
+    Friend WithEvents MobileOutCalButton As System.Windows.Forms.Button
+    Friend WithEvents FSCheckBox1 As System.Windows.Forms.CheckBox
+
+End Class
