@@ -101,6 +101,7 @@ Public Class CMUCalFunctions
         If SysErr.StartsWith("0") Then
         Else
             _UPVError = True
+            _UPVErrorMessage = SysErr
         End If
     End Sub
 
@@ -134,6 +135,7 @@ Public Class CMUCalFunctions
             If SysErr.StartsWith("0") Then
             Else
                 _UPVError = True
+                _UPVErrorMessage = SysErr
             End If
 
             Return ReturnValue

@@ -423,7 +423,7 @@ Partial Public Class Form1
             Directory.CreateDirectory(WorkingDir)
             For Each Code In Directory.GetFiles(ProgramDir + "\Files")
                 ' Keeps only the file name, e.g. "...\Files\a.ccl" becomes "a.ccl".
-                FileName = WorkingDir + "\" + Code.Substring(Code.LastIndexOf("\"c) + 1)
+                FileName = WorkingDir + "\" + Path.GetFileName(Code)
                 File.Copy(Code, FileName)
             Next
             WriteVersionFile()
@@ -437,7 +437,7 @@ Partial Public Class Form1
             If CopyRequired Then
                 If System.Windows.Forms.MessageBox.Show("Old version of working directory detected. Do you want to update (recommended)?", "Input and Output Calibration for PESQ", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.Yes Then
                     For Each Code In Directory.GetFiles(ProgramDir + "\Files")
-                        FileName = WorkingDir + "\" + Code.Substring(Code.LastIndexOf("\"c) + 1)
+                        FileName = WorkingDir + "\" + Path.GetFileName(Code)
                         ' Answering Yes overwrites every working file with the shipped copy,
                         ' including user-edited ones.
                         File.Copy(Code, FileName, True)
@@ -449,7 +449,7 @@ Partial Public Class Form1
                     ' Answering No copies only the files that are missing and leaves the stamp
                     ' untouched, so the prompt appears again on the next start.
                     For Each Code In Directory.GetFiles(ProgramDir + "\Files")
-                        FileName = WorkingDir + "\" + Code.Substring(Code.LastIndexOf("\"c) + 1)
+                        FileName = WorkingDir + "\" + Path.GetFileName(Code)
                         If Not File.Exists(FileName) Then
                             File.Copy(Code, FileName)
                         End If

@@ -32,7 +32,7 @@ Partial Public Class Form1
             MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        If Levels.AValue < Double.NaN And Levels.BValue < Double.NaN Then
+        If Levels.AValue < NaN And Levels.BValue < NaN Then
             MobileInCalValue = Levels.AValue
             ' Levels are held in volts and shown in mV. For example, 0.12345 V becomes 123.45 mV.
             ' With the "#.##" format a value of exactly 0 prints as " mV" with no digits.
@@ -98,7 +98,7 @@ Partial Public Class Form1
             MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        If Levels.AValue < Double.NaN And Levels.BValue < Double.NaN Then
+        If Levels.AValue < NaN And Levels.BValue < NaN Then
             EncoderCalValue = Levels.AValue
             MessageBox.Show("FS peak encoder input voltage = " & (1000 * EncoderCalValue).ToString("#.## mV"), "EncoderCalibration", MessageBoxButtons.OK, MessageBoxIcon.Information)
             EncoderCalValueTextBox1.Text = (1000 * EncoderCalValue).ToString("#.## mV")
@@ -155,7 +155,7 @@ Partial Public Class Form1
             MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        If Levels.AValue < Double.NaN And Levels.BValue < Double.NaN Then
+        If Levels.AValue < NaN And Levels.BValue < NaN Then
             EncoderCalValue = Levels.AValue
             MessageBox.Show("FS peak encoder input voltage = " & (1000 * EncoderCalValue).ToString("#.## mV"), "EncoderCalibration", MessageBoxButtons.OK, MessageBoxIcon.Information)
             EncoderCalValueTextBox1.Text = (1000 * EncoderCalValue).ToString("#.## mV")
@@ -234,7 +234,7 @@ Partial Public Class Form1
     Private Sub MISpeechCalibration()
         Dim GenFilters As String = String.Empty
         If GenFiltCheckBox.Checked Then GenFilters = GenFiltTextBox.Text
-        If DecoderCalValue < Double.NaN Then
+        If DecoderCalValue < NaN Then
             MessageBox.Show("GSM: Set 'Bit Stream' to 'Speechcod./Handset Low'!" & vbNewLine & _
                             "UMTS: Set 'Voice Settings' to 'Speechcodec Low'!" & vbNewLine & _
                             "cdma2000: Set 'Voice Coder' to '8k Enhanced (Low)'!", "EncoderCalibration", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -530,10 +530,10 @@ Partial Public Class Form1
         If MessageBox.Show("Do you really want to clear all values?", "Clear All Values", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = DialogResult.OK Then
 
             ' NaN marks a calibration value as not measured.
-            DecoderCalValue = Double.NaN
-            EncoderCalValue = Double.NaN
-            MobileInCalValue = Double.NaN
-            MobileOutCalValue = Double.NaN
+            DecoderCalValue = NaN
+            EncoderCalValue = NaN
+            MobileInCalValue = NaN
+            MobileOutCalValue = NaN
 
             DecoderCalFileTextBox1.Text = ""
             DecoderCalFileTextBox2.Text = ""
@@ -628,8 +628,36 @@ Partial Public Class Form1
         GenFiltBrowse()
     End Sub
 
+    Private Sub AnFiltBrowseButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnFiltBrowseButton1.Click
+        AnFiltBrowse()
+    End Sub
+
     Private Sub AnFiltBrowseButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnFiltBrowseButton2.Click
         AnFiltBrowse()
+    End Sub
+
+    ''' <summary>
+    ''' The two analyzer filter check boxes mirror each other, and ticking them with no filter file
+    ''' opens the browser, as the generator filter's pair does.
+    ''' </summary>
+    Private Sub AnFiltCheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnFiltCheckBox1.CheckedChanged
+        AnFiltCheckBox2.Checked = AnFiltCheckBox1.Checked
+        If AnFiltCheckBox1.Checked And AnFiltTextBox1.Text = String.Empty Then AnFiltBrowse()
+    End Sub
+
+    Private Sub AnFiltCheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnFiltCheckBox2.CheckedChanged
+        AnFiltCheckBox1.Checked = AnFiltCheckBox2.Checked
+    End Sub
+
+    ''' <summary>
+    ''' The four Scale Peak to Full Scale boxes show one setting; every setup load reads FSCheckBox1.
+    ''' </summary>
+    Private Sub FSCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FSCheckBox1.CheckedChanged, FSCheckBox2.CheckedChanged, FSCheckBox3.CheckedChanged, FSCheckBox4.CheckedChanged
+        Dim Checked As Boolean = CType(sender, CheckBox).Checked
+        FSCheckBox1.Checked = Checked
+        FSCheckBox2.Checked = Checked
+        FSCheckBox3.Checked = Checked
+        FSCheckBox4.Checked = Checked
     End Sub
 
     Private Sub UplinkIOSpeechCalButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UplinkIOSpeechCalButton.Click
@@ -642,6 +670,10 @@ Partial Public Class Form1
 
     Private Sub NetworkLoopSpeechCalButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NetworkLoopSpeechCalButton.Click
         NetworkLoopIOSpeechCalibration()
+    End Sub
+
+    Private Sub MobileLoopSpeechCalButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MobileLoopSpeechCalButton.Click
+        MobileLoopIOSpeechCalibration()
     End Sub
 
 

@@ -52,6 +52,10 @@ Partial Public Class Form1
         ' InitializeComponent so controls created there see it. It applies to this thread only;
         ' other threads keep the system culture unless set separately.
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("")
+        ' The environment variables UPV_PROGRAM_DIR and UPV_WORKING_DIR, where set, point the two
+        ' folders at this machine.
+        ProgramDir = If(Environment.GetEnvironmentVariable("UPV_PROGRAM_DIR"), ProgramDir)
+        WorkingDir = If(Environment.GetEnvironmentVariable("UPV_WORKING_DIR"), WorkingDir)
         InitializeComponent()
     End Sub
 

@@ -261,14 +261,14 @@ Partial Public Class Form1
         Me.DecoderCalBrowseButton3.Size = New System.Drawing.Size(80, 23)
         Me.DecoderCalBrowseButton3.TabIndex = 3
         Me.DecoderCalBrowseButton3.Text = "Browse"
-        Me.ToolTip1.SetToolTip(Me.DecoderCalBrowseButton3, "Load decoder calibration")
+        Me.ToolTip1.SetToolTip(Me.DecoderCalBrowseButton3, "Load encoder calibration")
         'EncoderCalBrowseButton2
         Me.EncoderCalBrowseButton2.Location = New System.Drawing.Point(448, 56)
         Me.EncoderCalBrowseButton2.Name = "EncoderCalBrowseButton2"
         Me.EncoderCalBrowseButton2.Size = New System.Drawing.Size(80, 23)
         Me.EncoderCalBrowseButton2.TabIndex = 2
         Me.EncoderCalBrowseButton2.Text = "Browse"
-        Me.ToolTip1.SetToolTip(Me.EncoderCalBrowseButton2, "Load encoder calibration")
+        Me.ToolTip1.SetToolTip(Me.EncoderCalBrowseButton2, "Load decoder calibration")
         'Label2
         Me.Label2.Location = New System.Drawing.Point(16, 56)
         Me.Label2.Name = "Label2"
