@@ -38,10 +38,14 @@ Public Class Bench
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Closes the window, as its close box does, and starts the program again.</summary>
-    Public Sub Restart()
+    ''' <summary>
+    ''' Closes the window, as its close box does, and starts the program again, after writing
+    ''' setup.set with the lines given.
+    ''' </summary>
+    Public Sub Restart(ByVal ParamArray Settings() As String)
         Form.Close()
         Form.Dispose()
+        If Settings.Length > 0 Then WriteFile("setup.set", Settings)
         Start()
     End Sub
 
@@ -52,7 +56,7 @@ Public Class Bench
     ''' <summary>Shows the tab that holds the control, as a user must, and clicks it.</summary>
     Public Sub Click(ByVal Name As String)
         Dim Button As Button = Find(Of Button)(Name)
-        Find(Of TabControl)("TabControl1").SelectedTab = TryCast(Button.Parent, TabPage)
+        If TypeOf Button.Parent Is TabPage Then Find(Of TabControl)("TabControl1").SelectedTab = CType(Button.Parent, TabPage)
         Application.DoEvents()
         Button.PerformClick()
         Application.DoEvents()
@@ -118,5 +122,7 @@ Public Class Bench
         Form.Close()
         Form.Dispose()
         Answerer.Dispose()
+        Environment.SetEnvironmentVariable("UPX_GAIN_DB", Nothing)
+        Environment.SetEnvironmentVariable("UPX_CLIP_DBV", Nothing)
     End Sub
 End Class
