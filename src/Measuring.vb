@@ -12,7 +12,6 @@ Public Class Measuring
         Me.FormBorderStyle = FormBorderStyle.FixedToolWindow
         Me.StartPosition = FormStartPosition.CenterScreen
         Me.ShowInTaskbar = False
-        Me.TopMost = True
         InfoLabel.Dock = DockStyle.Fill
         InfoLabel.TextAlign = ContentAlignment.MiddleCenter
         Me.Controls.Add(InfoLabel)
