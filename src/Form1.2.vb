@@ -122,6 +122,7 @@ Partial Public Class Form1
 
                         'Filter file
                         GenFiltTextBox.Text = LineInput(1)
+                        GenFiltTextBox1.Text = GenFiltTextBox.Text
                         ' This inner group has no EOF check per line. A file that ends inside it
                         ' throws and is caught, so the settings that follow it are not applied.
                         Temp = LineInput(1)
@@ -135,6 +136,7 @@ Partial Public Class Form1
 
                         'Check or uncheck Anti-Filter.
                         AnFiltTextBox1.Text = LineInput(1)
+                        AnFiltTextBox2.Text = AnFiltTextBox1.Text
                         Temp = LineInput(1)
                         If Val(Temp) = 1 Then
                             AnFiltCheckBox1.Checked = True

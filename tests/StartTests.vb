@@ -49,6 +49,9 @@ Public Class StartTests
             Bench.Check("MinimizeCheckBox", False)
             Bench.Find(Of RadioButton)("RadioButton26").Checked = True
             Bench.Check("FSCheckBox1", True)
+            Dim Filter As String = Bench.WriteFile("an.npz", "filter")
+            Bench.Files.Enqueue("an.npz")
+            Bench.Check("AnFiltCheckBox2", True)
             Bench.Find(Of TabControl)("TabControl1").SelectedIndex = 2
             Bench.Click("CloseButton")
             Assert.True(File.Exists(Path.Combine(Bench.WorkingDir, "setup.set")))
@@ -62,6 +65,8 @@ Public Class StartTests
             Assert.True(Bench.Find(Of RadioButton)("RadioButton26").Checked)
             Assert.True(Bench.Checked("FSCheckBox1"))
             Assert.Equal(2, Bench.Find(Of TabControl)("TabControl1").SelectedIndex)
+            Assert.True(Bench.Checked("AnFiltCheckBox2"))
+            Assert.Equal(Filter, Bench.Text("AnFiltTextBox2"))
         End Using
     End Sub
 
