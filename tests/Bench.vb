@@ -23,10 +23,10 @@ Public Class Bench
     Private WithEvents Answerer As New Timer With {.Interval = 20}
     Private ReadOnly Answered As New HashSet(Of Form)
 
-    Public Sub New(Optional ByVal WorkingDir As String = Nothing)
-        Me.WorkingDir = If(WorkingDir, Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "1GA50"))
+    Public Sub New()
+        WorkingDir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "1GA50")
         Environment.SetEnvironmentVariable("UPV_PROGRAM_DIR", ProgramDir)
-        Environment.SetEnvironmentVariable("UPV_WORKING_DIR", Me.WorkingDir)
+        Environment.SetEnvironmentVariable("UPV_WORKING_DIR", WorkingDir)
         Console.SetError(Log)
         Answerer.Start()
         Start()
@@ -53,8 +53,12 @@ Public Class Bench
         Return CType(Form.Controls.Find(Name, True)(0), T)
     End Function
 
-    ''' <summary>Shows the tab that holds the control, as a user must, and clicks it.</summary>
-    Public Sub Click(ByVal Name As String)
+    ''' <summary>
+    ''' Shows the tab that holds the control, as a user must, and clicks it; the file dialogs it opens
+    ''' pick the files given, in order.
+    ''' </summary>
+    Public Sub Click(ByVal Name As String, ByVal ParamArray Picks() As String)
+        Array.ForEach(Picks, AddressOf Files.Enqueue)
         Dim Button As Button = Find(Of Button)(Name)
         If TypeOf Button.Parent Is TabPage Then Find(Of TabControl)("TabControl1").SelectedTab = CType(Button.Parent, TabPage)
         Application.DoEvents()

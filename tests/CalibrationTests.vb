@@ -3,8 +3,7 @@ Public Class CalibrationTests
     <Fact>
     Public Sub DecoderCalShowsTheValueOnEveryTabAndSavesIt()
         Using Bench As New Bench
-            Bench.Files.Enqueue("decoder.ccl")
-            Bench.Click("DecoderCalButton3")
+            Bench.Click("DecoderCalButton3", "decoder.ccl")
             Assert.True(Bench.Shown("FS peak decoder output voltage = 223.87 mV"))
             For Each Box As String In {"DecoderCalValueTextBox1", "DecoderCalValueTextBox2", "DecoderCalValueTextBox3"}
                 Assert.Equal("223.87 mV", Bench.Text(Box))
@@ -32,8 +31,7 @@ Public Class CalibrationTests
             Assert.DoesNotContain("MMEM", Bench.Log.ToString())
 
             Bench.Click("DecoderCalButton32")
-            Bench.Files.Enqueue("encoder.ccl")
-            Bench.Click("EncoderCalButton2")
+            Bench.Click("EncoderCalButton2", "encoder.ccl")
             Assert.Equal("446.68 mV", Bench.Text("EncoderCalValueTextBox1"))
             Assert.Equal("446.68 mV", Bench.Text("EncoderCalValueTextBox2"))
             Assert.Equal({"UPV_1GA50_CAL", "encoder", ".446684"}, File.ReadAllLines(Path.Combine(Bench.WorkingDir, "encoder.ccl")))
@@ -47,10 +45,8 @@ Public Class CalibrationTests
             Assert.True(Bench.Shown("Encoder calibration value missing"))
 
             Bench.WriteFile("encoder.ccl", "UPV_1GA50_CAL", "encoder", ".446684")
-            Bench.Files.Enqueue("encoder.ccl")
-            Bench.Click("EncoderCalBrowseButton1")
-            Bench.Files.Enqueue("out.ccl")
-            Bench.Click("MobileOutCalButton")
+            Bench.Click("EncoderCalBrowseButton1", "encoder.ccl")
+            Bench.Click("MobileOutCalButton", "out.ccl")
             Assert.Contains("> SOURce:VOLTage:TOTal -4.0 DBV", Bench.Log.ToString())
             Assert.Equal("316.23 mV", Bench.Text("MobileOutCalValueTextBox2"))
             Assert.Equal({"UPV_1GA50_CAL", "mobile_out", ".316228"}, File.ReadAllLines(Path.Combine(Bench.WorkingDir, "out.ccl")))
@@ -73,14 +69,12 @@ Public Class CalibrationTests
             Assert.True(Bench.Shown("Decoder calibration value missing"))
 
             Bench.WriteFile("decoder.ccl", "UPV_1GA50_CAL", "decoder", ".223872")
-            Bench.Files.Enqueue("decoder.ccl")
-            Bench.Click("DecoderCalBrowseButton1")
+            Bench.Click("DecoderCalBrowseButton1", "decoder.ccl")
             Dim Filter As String = Bench.WriteFile("gen.npz", "filter")
             Bench.Files.Enqueue("gen.npz")
             Bench.Check("GenFiltCheckBox", True)
             Bench.Find(Of RadioButton)("RadioButton26").Checked = Reduced
-            Bench.Files.Enqueue("in.ccl")
-            Bench.Click(Button)
+            Bench.Click(Button, "in.ccl")
             Assert.Contains("> SENSe:UFILter9:FNAMe '" & Filter & "'", Bench.Log.ToString())
             Assert.Equal(Value, Bench.Text("MobileInCalValueTextBox2"))
             Dim Lines() As String = File.ReadAllLines(Path.Combine(Bench.WorkingDir, "in.ccl"))
@@ -104,10 +98,7 @@ Public Class CalibrationTests
     <InlineData("MobileLoopSpeechCalButton", "EncoderCalValueTextBox1", "encoder", "DecoderCalValueTextBox3", "decoder", "7673.61 mV", 0)>
     Public Sub InOutCalsShowAndSaveBothValues(ByVal Button As String, ByVal FirstBox As String, ByVal FirstType As String, ByVal SecondBox As String, ByVal SecondType As String, ByVal SecondValue As String, ByVal CurveLines As Integer)
         Using Bench As New Bench
-            Bench.Files.Enqueue("first.ccl")
-            Bench.Files.Enqueue("second.ccl")
-            Bench.Files.Enqueue("curve.csv")
-            Bench.Click(Button)
+            Bench.Click(Button, "first.ccl", "second.ccl", "curve.csv")
             Assert.Equal("891.25 mV", Bench.Text(FirstBox))
             Assert.Equal(SecondValue, Bench.Text(SecondBox))
             Assert.Equal(FirstType, File.ReadAllLines(Path.Combine(Bench.WorkingDir, "first.ccl"))(1))

@@ -74,8 +74,7 @@ Public Class SetupTests
             Assert.DoesNotContain("measure.set", Bench.Log.ToString())
 
             Bench.WriteFile("in.ccl", "UPV_1GA50_CAL", "mobile_in", ".5", Path.Combine(Bench.WorkingDir, "gen.npz"))
-            Bench.Files.Enqueue("in.ccl")
-            Bench.Click("MobileInCalBrowseButton2")
+            Bench.Click("MobileInCalBrowseButton2", "in.ccl")
             Bench.Click("UplinkSetupLoadButton")
             Assert.Contains("> SENSe:UFILter9:FNAMe '" & Path.Combine(Bench.WorkingDir, "gen.npz") & "'", Bench.Log.ToString())
             Assert.Contains("> SOURce:FILTer UFIL9", Bench.Log.ToString())

@@ -43,8 +43,7 @@ Public Class StartTests
     Public Sub CloseWritesTheSettingsAndTheNextStartReadsThemBack()
         Using Bench As New Bench
             Bench.WriteFile("decoder.ccl", "UPV_1GA50_CAL", "decoder", ".5")
-            Bench.Files.Enqueue("decoder.ccl")
-            Bench.Click("DecoderCalBrowseButton1")
+            Bench.Click("DecoderCalBrowseButton1", "decoder.ccl")
             Bench.Find(Of NumericUpDown)("dBFSUpDown1").Value = -3.5D
             Bench.Check("MinimizeCheckBox", False)
             Bench.Find(Of RadioButton)("RadioButton26").Checked = True
