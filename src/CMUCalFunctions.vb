@@ -676,7 +676,6 @@ Public Class CMUCalFunctions
 
         'The input level is the input level for idle tone
         voltage_offset = DecoderCalValue / (10 ^ 0.9570000000000001 * 10 ^ 0.1915)
-        High_Level_Probe = 20 * Math.Log10(Gain)
 
         Try
             If ReducedLevel = True Then voltage_offset = DecoderCalValue / (10 ^ 1.457 * 10 ^ 0.1915)
@@ -700,6 +699,7 @@ Public Class CMUCalFunctions
                 UPVCommand("SOURce:FILTer UFIL9")
                 Gain = 0.1
             End If
+            High_Level_Probe = 20 * Math.Log10(Gain)
             UPVCommand("SENSe:VOLTage:RANGe2:VALue " & DecoderCalValue)
             UPVCommand("SENSe:FUNCtion RMS")
             UPVCommand("SENSe:FUNCtion:APERture:MODE VAL")

@@ -55,13 +55,13 @@ Public Class CalibrationTests
 
     ''' <summary>
     ''' Mobile Input Cal. and M. I. Speech Cal. (at -16 and -26 dBm0) need a decoder value, send the
-    ''' ticked generator filter to the analyzer and save it with the value. The speech calibration
-    ''' starts the filtered generator 20 dB higher, so the stand-in's path is given less gain there.
+    ''' ticked generator filter to the analyzer and save it with the value. The filtered speech
+    ''' calibration starts at 0.1 V; at -21 dB that first reading is near enough for the fine search.
     ''' </summary>
     <Theory>
     <InlineData("MobileInCalButton", False, "-6", "446.68 mV")>
-    <InlineData("MISpeechCalButton", False, "-30", "213.09 mV")>
-    <InlineData("MISpeechCalButton", True, "-40", "673.85 mV")>
+    <InlineData("MISpeechCalButton", False, "-21", "75.61 mV")>
+    <InlineData("MISpeechCalButton", True, "-21", "75.61 mV")>
     Public Sub MobileInputCalsUseTheGeneratorFilterAndSaveIt(ByVal Button As String, ByVal Reduced As Boolean, ByVal GainDb As String, ByVal Value As String)
         Using Bench As New Bench
             Environment.SetEnvironmentVariable("UPX_GAIN_DB", GainDb)
