@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' A modeless window, titled with the caption, that shows a picture file.
 ''' </summary>

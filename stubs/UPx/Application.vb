@@ -1,8 +1,6 @@
 ' Stand-in for the audio analyzer's remote-control driver. The analyzer is a device and is not
 ' rebuilt here: this class keeps the instrument's state in memory, across connections, and models
 ' the audio path that the calibrations measure. Each command and each reply goes to standard error.
-Imports System.Globalization
-Imports System.IO
 
 Public Interface Application
     Sub InitTCP(ByVal Resource As String)
