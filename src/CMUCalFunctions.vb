@@ -107,7 +107,7 @@ Public Class CMUCalFunctions
 
     ''' <summary>
     ''' An empty reply triggers a resend, so the query may run more than once. After an exception a
-    ''' message box appears and Nothing is returned.
+    ''' message box appears, _UPVError is set and Nothing is returned.
     ''' </summary>
     Private Function UPVQuery(ByVal QueryString As String) As String
         'query the value that is the data requested
@@ -141,6 +141,8 @@ Public Class CMUCalFunctions
             Return ReturnValue
         Catch ex As Exception
             MessageBox.Show("UPV query error")
+            _UPVError = True
+            _UPVErrorMessage = ex.Message
         End Try
     End Function
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -151,7 +153,7 @@ Public Class CMUCalFunctions
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Public Sub StartSingleMeasurement()
 
-        InitiateUpx("localhost")
+        If Not InitiateUpx("localhost") Then Exit Sub
         UPVCommand("Output On")
         UPVCommand("INIT:CONT OFF")
         CloseUpx()
@@ -275,7 +277,7 @@ Public Class CMUCalFunctions
             End With
             System.Windows.Forms.Application.DoEvents()
 
-            InitiateUpx("localhost")
+            If Not InitiateUpx("localhost") Then Exit Try
 
             UPVCommand("*CLS")
 
@@ -377,7 +379,7 @@ Public Class CMUCalFunctions
             End With
             System.Windows.Forms.Application.DoEvents()
 
-            InitiateUpx("localhost")
+            If Not InitiateUpx("localhost") Then Exit Try
 
             UPVCommand("*CLS")
             'Load tone setup
@@ -412,7 +414,7 @@ Public Class CMUCalFunctions
                         ' spanning less than 0.2.
                         Do
                             If LoopFinished = True Then
-                                For n = 0 To 8
+                                For n = 0 To 9
                                     UPVCommand("INIT:CONT OFF;*WAI")
                                     Answer = UPVQuery("SENS:DATA2?")
                                     SignalLevel(n) = Val(Answer)
@@ -505,7 +507,7 @@ Public Class CMUCalFunctions
             End With
             System.Windows.Forms.Application.DoEvents()
 
-            InitiateUpx("localhost")
+            If Not InitiateUpx("localhost") Then Exit Try
 
             UPVCommand("*CLS")
             'Load tone setup
@@ -528,6 +530,7 @@ Public Class CMUCalFunctions
             ' Returns the raw peak reading from SENS:DATA? after the 8.3 s interval, without
             ' conversion.
             MobileOutputCal = Val(Answer)
+            UPVCommand("Output Off")
         Catch ex As Exception
             UPVCommand("Output Off")
         End Try
@@ -578,7 +581,7 @@ Public Class CMUCalFunctions
             End With
             System.Windows.Forms.Application.DoEvents()
 
-            InitiateUpx("localhost")
+            If Not InitiateUpx("localhost") Then MeasureBox.Hide() : Return NaN
 
             UPVCommand("*CLS")
             'Load tone setup
@@ -687,7 +690,7 @@ Public Class CMUCalFunctions
             End With
             System.Windows.Forms.Application.DoEvents()
 
-            InitiateUpx("localhost")
+            If Not InitiateUpx("localhost") Then MeasureBox.Hide() : Return NaN
 
             UPVCommand("*CLS")
             'Load tone setup
@@ -861,7 +864,7 @@ Public Class CMUCalFunctions
 
 
         Try
-            InitiateUpx("localhost")
+            If Not InitiateUpx("localhost") Then InOutCal.AValue = NaN : InOutCal.BValue = NaN : Exit Function
             With MeasureBox
                 .Show()
             End With
@@ -972,6 +975,7 @@ Public Class CMUCalFunctions
             UPVCommand("Output Off")
         End Try
         UPVCommand("Output Off")
+        CloseUpx()
         With MeasureBox
             .Hide()
         End With
@@ -997,7 +1001,7 @@ Public Class CMUCalFunctions
         Const ref_level As Double = 24.7
 
         Try
-            InitiateUpx("localhost")
+            If Not InitiateUpx("localhost") Then InOutSpeechCal.AValue = NaN : InOutSpeechCal.BValue = NaN : Exit Function
             With MeasureBox
                 .Show()
             End With
@@ -1117,6 +1121,7 @@ Public Class CMUCalFunctions
             UPVCommand("Output Off")
         End Try
         UPVCommand("Output Off")
+        CloseUpx()
 
         With MeasureBox
             .Hide()
@@ -1142,7 +1147,7 @@ Public Class CMUCalFunctions
         Dim MinDeviation As Double = 1000
         Dim Corrupt As Boolean = False
         Try
-            InitiateUpx("localhost")
+            If Not InitiateUpx("localhost") Then InOutSpeechCal2.AValue = NaN : InOutSpeechCal2.BValue = NaN : Exit Function
             With MeasureBox
                 .Show()
             End With
@@ -1252,6 +1257,7 @@ Public Class CMUCalFunctions
         End Try
         UPVCommand("Output Off")
         UPVCommand("SOURce:PLAY:RESTart Auto")
+        CloseUpx()
 
         With MeasureBox
             .Hide()

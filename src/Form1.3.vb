@@ -277,16 +277,13 @@ Partial Public Class Form1
                         StoreCalFile(.FileName, MobileInCalValue, "mobile_in", calfilter)
                         MobileInCalFileTextBox1.Text = .FileName
                         MobileInCalFileTextBox2.Text = .FileName
-                        ' The filter is remembered only when the calibration is saved.
                         MobileInCalFilter = calfilter
                     Else
                         MobileInCalFileTextBox1.Text = ""
                         MobileInCalFileTextBox2.Text = ""
-                        ' Cancelling keeps the measured value but resets the filter to empty.
-                        ' Uplink and network-loop loading then pass the filter check only while
-                        ' calfilter is empty, meaning the generator filter is unchecked or its
-                        ' text is empty.
-                        MobileInCalFilter = String.Empty
+                        ' Cancelling keeps the measured value, so it keeps the filter it was
+                        ' measured with too.
+                        MobileInCalFilter = calfilter
                     End If
                 End With
             End If

@@ -132,6 +132,11 @@ Partial Public Class Form1
     ''' decoder values.
     ''' </summary>
     Private Sub BrowseMobileLoopSetup()
+        ' Without both values LoadMobileLoopSetup only warns of the missing ones.
+        If Not (EncoderCalValue < NaN And DecoderCalValue < NaN) Then
+            LoadMobileLoopSetup()
+            Exit Sub
+        End If
         With OpenFileDialog1
             If MobileLoopSetupTextBox.Text <> String.Empty And System.IO.File.Exists(MobileLoopSetupTextBox.Text) Then
                 .FileName = MobileLoopSetupTextBox.Text
@@ -190,6 +195,7 @@ Partial Public Class Form1
             ' calibration values and file names stay as they were.
             If Result.AValue < NaN And Result.BValue < NaN Then
                 MobileInCalValue = Result.AValue
+                MobileInCalFilter = GenFilt
                 ' Values are in volts and shown in mV: 0.12345 becomes "123.45 mV". With the "#"
                 ' pattern a value under 1 mV loses its leading zero, so 0.0004 shows as ".4 mV".
                 ' The decimal separator follows the current culture.
@@ -292,6 +298,7 @@ Partial Public Class Form1
 
             If Result.AValue < NaN And Result.BValue < NaN Then
                 MobileInCalValue = Result.AValue
+                MobileInCalFilter = GenFilt
                 MessageBox.Show("FS peak mobile input voltage = " & (1000 * MobileInCalValue).ToString("#.## mV"), _
                                 "Mobile Input Calibration", _
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -518,6 +525,7 @@ Partial Public Class Form1
         ' in use.
         If Result.AValue < NaN And Result.BValue < NaN Then
             MobileInCalValue = Result.AValue
+            MobileInCalFilter = GenFilt
             MessageBox.Show("FS peak mobile input voltage = " & (1000 * MobileInCalValue).ToString("#.## mV"), _
                             "Mobile Input Calibration", _
                             MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -539,7 +547,7 @@ Partial Public Class Form1
                 .InitialDirectory = WorkingDir
                 .Filter = "UPV Calibration Files (*.ccl)|*.ccl"
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                    StoreCalFile(.FileName, MobileInCalValue, "mobile_in")
+                    StoreCalFile(.FileName, MobileInCalValue, "mobile_in", GenFilt)
                     MobileInCalFileTextBox1.Text = .FileName
                     MobileInCalFileTextBox2.Text = .FileName
                 Else

@@ -34,6 +34,7 @@ Partial Public Class Form1
         End If
         If Levels.AValue < NaN And Levels.BValue < NaN Then
             MobileInCalValue = Levels.AValue
+            MobileInCalFilter = GenFilters
             ' Levels are held in volts and shown in mV. For example, 0.12345 V becomes 123.45 mV.
             ' With the "#.##" format a value of exactly 0 prints as " mV" with no digits.
             MessageBox.Show("FS peak mobile input voltage = " & (1000 * MobileInCalValue).ToString("#.## mV"), "Mobile Input Calibration", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -55,7 +56,7 @@ Partial Public Class Form1
                 If .ShowDialog = DialogResult.OK Then
                     ' The value is written to a file only when the user confirms. Cancelling still
                     ' keeps the measured value in memory and in the value boxes.
-                    StoreCalFile(.FileName, MobileInCalValue, "mobile_in")
+                    StoreCalFile(.FileName, MobileInCalValue, "mobile_in", GenFilters)
                     MobileInCalFileTextBox1.Text = .FileName
                     MobileInCalFileTextBox2.Text = .FileName
                 Else
@@ -224,6 +225,7 @@ Partial Public Class Form1
             End If
             MessageBox.Show(Text, CaptionText)
         Catch ex As Exception
+            FileClose(4)
         End Try
     End Sub
 
@@ -256,13 +258,13 @@ Partial Public Class Form1
                         StoreCalFile(.FileName, MobileInCalValue, "mobile_in", GenFilters)
                         MobileInCalFileTextBox1.Text = .FileName
                         MobileInCalFileTextBox2.Text = .FileName
-                        ' MobileInCalFilter changes only together with a saved file. It is cleared
-                        ' on cancel, so it never describes a value that was not saved.
+                        ' MobileInCalFilter is the filter that MobileInCalValue was measured with,
+                        ' whether the value is saved or not.
                         MobileInCalFilter = GenFilters
                     Else
                         MobileInCalFileTextBox1.Text = "" 'cancel
                         MobileInCalFileTextBox2.Text = ""
-                        MobileInCalFilter = String.Empty
+                        MobileInCalFilter = GenFilters
                     End If
                 End With
 

@@ -126,5 +126,6 @@ Public Class Bench
         Answerer.Dispose()
         Environment.SetEnvironmentVariable("UPX_GAIN_DB", Nothing)
         Environment.SetEnvironmentVariable("UPX_CLIP_DBV", Nothing)
+        Environment.SetEnvironmentVariable("UPX_OFFLINE", Nothing)
     End Sub
 End Class

@@ -23,6 +23,31 @@ Public Class CalibrationTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' With the analyzer's firmware not running, a calibration or a setup load warns, hides the
+    ''' measuring window and keeps the earlier values, and the program goes on.
+    ''' </summary>
+    <Theory>
+    <InlineData("DecoderCalButton1", "DecoderCalValueTextBox1")>
+    <InlineData("EncoderCalButton1", "EncoderCalValueTextBox1")>
+    <InlineData("MobileOutCalButton", "MobileOutCalValueTextBox1")>
+    <InlineData("MobileInCalButton", "MobileInCalValueTextBox1")>
+    <InlineData("MISpeechCalButton", "MobileInCalValueTextBox1")>
+    <InlineData("UplinkIOCalButton", "MobileInCalValueTextBox1")>
+    <InlineData("UplinkIOSpeechCalButton", "DecoderCalValueTextBox1")>
+    <InlineData("UplinkSetupLoadButton", "DecoderCalValueTextBox1")>
+    Public Sub WithoutTheAnalyzerACalibrationOrLoadWarnsAndKeepsTheValues(ByVal Button As String, ByVal Box As String)
+        Using Bench As New Bench
+            Bench.Restart("UPV_1GA50_SETUP", "", "1", "", ".25", "", ".5", "", "", Bench.WriteFile("measure.set", "state"))
+            Environment.SetEnvironmentVariable("UPX_OFFLINE", "1")
+            Dim Before As String = Bench.Text(Box)
+            Bench.Click(Button)
+            Assert.True(Bench.Shown("Initialization of UPV remote control failed."))
+            Assert.False(Application.OpenForms.OfType(Of Measuring)().Any(Function(Window) Window.Visible))
+            Assert.Equal(Before, Bench.Text(Box))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub EncoderCalNeedsADecoderValue()
         Using Bench As New Bench
@@ -104,6 +129,7 @@ Public Class CalibrationTests
             Assert.Equal(FirstType, File.ReadAllLines(Path.Combine(Bench.WorkingDir, "first.ccl"))(1))
             Assert.Equal(SecondType, File.ReadAllLines(Path.Combine(Bench.WorkingDir, "second.ccl"))(1))
             Assert.Equal(CurveLines, If(CurveLines = 0, 0, File.ReadAllLines(Path.Combine(Bench.WorkingDir, "curve.csv")).Length))
+            Assert.EndsWith("UPx Close", Bench.Log.ToString().TrimEnd())
         End Using
     End Sub
 
@@ -136,6 +162,7 @@ Public Class CalibrationTests
             Assert.Contains("> INPut:CHANnel CH2", Bench.Log.ToString())
             Assert.Equal(0.177828, Levels.AValue, 5)
             Assert.Equal(3.162278, Levels.BValue, 5)
+            Assert.EndsWith("UPx Close", Bench.Log.ToString().TrimEnd())
         End Using
     End Sub
 

@@ -56,6 +56,11 @@ Public Class SetupTests
             Bench.Click("NetworkLoopBrowseButton")
             Assert.True(Bench.Shown("Mobile input calibration value missing"))
             Assert.True(Bench.Shown("Mobile output calibration value missing"))
+            Bench.Messages.Clear()
+            Bench.WriteFile("chosen.set", "state")
+            Bench.Click("MobileLoopBrowseButton", "chosen.set")
+            Assert.True(Bench.Shown("Encoder calibration value missing"))
+            Assert.True(Bench.Shown("Decoder calibration value missing"))
             Assert.DoesNotContain("MMEM", Bench.Log.ToString())
         End Using
         Using Bench As Bench = Calibrated("0")
@@ -78,6 +83,30 @@ Public Class SetupTests
             Bench.Click("UplinkSetupLoadButton")
             Assert.Contains("> SENSe:UFILter9:FNAMe '" & Path.Combine(Bench.WorkingDir, "gen.npz") & "'", Bench.Log.ToString())
             Assert.Contains("> SOURce:FILTer UFIL9", Bench.Log.ToString())
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A mobile input value measured with the generator filter keeps that filter for loading,
+    ''' whether its file is saved (then with the filter in it) or not.
+    ''' </summary>
+    <Theory>
+    <InlineData("MobileInCalButton", False, "UplinkSetupLoadButton")>
+    <InlineData("MISpeechCalButton", False, "UplinkSetupLoadButton")>
+    <InlineData("UplinkIOCalButton", True, "UplinkSetupLoadButton")>
+    <InlineData("UplinkIOSpeechCalButton", True, "UplinkSetupLoadButton")>
+    <InlineData("NetworkLoopIOCalButton", True, "NetworkLoopSetupLoadButton")>
+    <InlineData("NetworkLoopSpeechCalButton", True, "NetworkLoopSetupLoadButton")>
+    Public Sub AMobileInputValueKeepsTheGeneratorFilterItWasMeasuredWith(ByVal Calibration As String, ByVal Saved As Boolean, ByVal Load As String)
+        Using Bench As Bench = Calibrated("1")
+            Dim Filter As String = Path.Combine(Bench.WorkingDir, "gen.npz")
+            Bench.WriteFile("measure.set", "state")
+            Bench.Click(Calibration, If(Saved, {"in.ccl"}, {}))
+            If Saved Then Assert.Equal({"mobile_in", Filter}, File.ReadAllLines(Path.Combine(Bench.WorkingDir, "in.ccl")).Where(Function(Line, Index) Index = 1 Or Index = 3))
+            Bench.Log.GetStringBuilder().Clear()
+            Bench.Click(Load)
+            Assert.False(Bench.Shown("different filter setting"))
+            Assert.Contains("> SENSe:UFILter9:FNAMe '" & Filter & "'", Bench.Log.ToString())
         End Using
     End Sub
 

@@ -21,6 +21,8 @@ Public Class ApplicationClass
     ' The level of the tester's full-scale decoder tone, the gain from the generator to the
     ' analyzer's input, and the level at which that path clips, all in dBV.
     Private DecoderDbv, GainDb, ClipDbv As Double
+    ' False while the analyzer's firmware does not run (UPX_OFFLINE=1) or after Close.
+    Private Connected As Boolean
 
     Public Property Timeout() As Integer Implements Application.Timeout
 
@@ -29,10 +31,13 @@ Public Class ApplicationClass
         DecoderDbv = Setting("UPX_DECODER_DBV", -16)
         GainDb = Setting("UPX_GAIN_DB", -6)
         ClipDbv = Setting("UPX_CLIP_DBV", -10)
+        Connected = Setting("UPX_OFFLINE", 0) = 0
+        If Not Connected Then Throw New IOException("No analyzer answers at " & Resource)
     End Sub
 
     Public Sub Write(ByVal Command As String) Implements Application.Write
         Log("> " & Command)
+        If Not Connected Then Throw New IOException("Not connected")
         For Each Part As String In Command.Split(";"c)
             Execute(Part.Trim())
         Next
@@ -49,6 +54,7 @@ Public Class ApplicationClass
 
     Public Sub Close() Implements Application.Close
         Log("Close")
+        Connected = False
     End Sub
 
     Private Sub Execute(ByVal Part As String)
