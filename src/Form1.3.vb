@@ -265,6 +265,7 @@ Partial Public Class Form1
             End If
             If (maxpeak < 3.0E+38) Then
                 MobileInCalValue = maxpeak
+                MobileInCalFilter = calfilter
                 MessageBox.Show("FS peak mobile input voltage = " & (1000.0 * MobileInCalValue).ToString("#.## mV"), "Mobile Input Calibration", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 MobileInCalValueTextBox1.Text = (1000.0 * MobileInCalValue).ToString("#.## mV")
                 MobileInCalValueTextBox2.Text = (1000.0 * MobileInCalValue).ToString("#.## mV")
@@ -277,13 +278,9 @@ Partial Public Class Form1
                         StoreCalFile(.FileName, MobileInCalValue, "mobile_in", calfilter)
                         MobileInCalFileTextBox1.Text = .FileName
                         MobileInCalFileTextBox2.Text = .FileName
-                        MobileInCalFilter = calfilter
                     Else
                         MobileInCalFileTextBox1.Text = ""
                         MobileInCalFileTextBox2.Text = ""
-                        ' Cancelling keeps the measured value, so it keeps the filter it was
-                        ' measured with too.
-                        MobileInCalFilter = calfilter
                     End If
                 End With
             End If

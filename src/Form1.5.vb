@@ -245,6 +245,7 @@ Partial Public Class Form1
             ' value unchanged.
             If MobileInCalValue_loc < 3.0E+38 Then
                 MobileInCalValue = MobileInCalValue_loc
+                MobileInCalFilter = GenFilters
                 MessageBox.Show("FS peak mobile input voltage = " & (1000 * MobileInCalValue).ToString("#.## mV"), "Mobile Input Calibration", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 MobileInCalValueTextBox1.Text = (1000 * MobileInCalValue).ToString("#.## mV")
                 MobileInCalValueTextBox2.Text = (1000 * MobileInCalValue).ToString("#.## mV")
@@ -258,13 +259,9 @@ Partial Public Class Form1
                         StoreCalFile(.FileName, MobileInCalValue, "mobile_in", GenFilters)
                         MobileInCalFileTextBox1.Text = .FileName
                         MobileInCalFileTextBox2.Text = .FileName
-                        ' MobileInCalFilter is the filter that MobileInCalValue was measured with,
-                        ' whether the value is saved or not.
-                        MobileInCalFilter = GenFilters
                     Else
                         MobileInCalFileTextBox1.Text = "" 'cancel
                         MobileInCalFileTextBox2.Text = ""
-                        MobileInCalFilter = GenFilters
                     End If
                 End With
 
