@@ -12,7 +12,7 @@ Partial Public Class Form1
         Me.DecoderCalButton1 = New System.Windows.Forms.Button()
         Me.EncoderCalButton1 = New System.Windows.Forms.Button()
         Me.UplinkIOCalButton = New System.Windows.Forms.Button()
-        Me.DecoderCalButton32 = New System.Windows.Forms.Button()
+        Me.DecoderCalButton2 = New System.Windows.Forms.Button()
         Me.DownlinkIOCalButton = New System.Windows.Forms.Button()
         Me.CloseButton = New System.Windows.Forms.Button()
         Me.NetworkLoopIOCalButton = New System.Windows.Forms.Button()
@@ -26,8 +26,8 @@ Partial Public Class Form1
         Me.MobileInCalBrowseButton2 = New System.Windows.Forms.Button()
         Me.MobileOutCalBrowseButton2 = New System.Windows.Forms.Button()
         Me.MobileOutCalBrowseButton1 = New System.Windows.Forms.Button()
-        Me.DecoderCalBrowseButton3 = New System.Windows.Forms.Button()
         Me.EncoderCalBrowseButton2 = New System.Windows.Forms.Button()
+        Me.DecoderCalBrowseButton3 = New System.Windows.Forms.Button()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.UplinkSetupLoadButton = New System.Windows.Forms.Button()
@@ -165,13 +165,13 @@ Partial Public Class Form1
         Me.UplinkIOCalButton.TabIndex = 6
         Me.UplinkIOCalButton.Text = "In/Out Cal."
         Me.ToolTip1.SetToolTip(Me.UplinkIOCalButton, "Alternative method using the input/output-curve")
-        'DecoderCalButton32
-        Me.DecoderCalButton32.Location = New System.Drawing.Point(16, 56)
-        Me.DecoderCalButton32.Name = "DecoderCalButton32"
-        Me.DecoderCalButton32.Size = New System.Drawing.Size(128, 23)
-        Me.DecoderCalButton32.TabIndex = 2
-        Me.DecoderCalButton32.Text = "Decoder Cal."
-        Me.ToolTip1.SetToolTip(Me.DecoderCalButton32, "Measures FS output voltage of system simulator")
+        'DecoderCalButton2
+        Me.DecoderCalButton2.Location = New System.Drawing.Point(16, 56)
+        Me.DecoderCalButton2.Name = "DecoderCalButton2"
+        Me.DecoderCalButton2.Size = New System.Drawing.Size(128, 23)
+        Me.DecoderCalButton2.TabIndex = 2
+        Me.DecoderCalButton2.Text = "Decoder Cal."
+        Me.ToolTip1.SetToolTip(Me.DecoderCalButton2, "Measures FS output voltage of system simulator")
         'DownlinkIOCalButton
         Me.DownlinkIOCalButton.Location = New System.Drawing.Point(16, 176)
         Me.DownlinkIOCalButton.Name = "DownlinkIOCalButton"
@@ -255,20 +255,20 @@ Partial Public Class Form1
         Me.MobileOutCalBrowseButton1.TabIndex = 6
         Me.MobileOutCalBrowseButton1.Text = "Browse"
         Me.ToolTip1.SetToolTip(Me.MobileOutCalBrowseButton1, "Load mobile output calibration from file")
-        'DecoderCalBrowseButton3
-        Me.DecoderCalBrowseButton3.Location = New System.Drawing.Point(448, 96)
-        Me.DecoderCalBrowseButton3.Name = "DecoderCalBrowseButton3"
-        Me.DecoderCalBrowseButton3.Size = New System.Drawing.Size(80, 23)
-        Me.DecoderCalBrowseButton3.TabIndex = 3
-        Me.DecoderCalBrowseButton3.Text = "Browse"
-        Me.ToolTip1.SetToolTip(Me.DecoderCalBrowseButton3, "Load encoder calibration")
         'EncoderCalBrowseButton2
-        Me.EncoderCalBrowseButton2.Location = New System.Drawing.Point(448, 56)
+        Me.EncoderCalBrowseButton2.Location = New System.Drawing.Point(448, 96)
         Me.EncoderCalBrowseButton2.Name = "EncoderCalBrowseButton2"
         Me.EncoderCalBrowseButton2.Size = New System.Drawing.Size(80, 23)
-        Me.EncoderCalBrowseButton2.TabIndex = 2
+        Me.EncoderCalBrowseButton2.TabIndex = 3
         Me.EncoderCalBrowseButton2.Text = "Browse"
-        Me.ToolTip1.SetToolTip(Me.EncoderCalBrowseButton2, "Load decoder calibration")
+        Me.ToolTip1.SetToolTip(Me.EncoderCalBrowseButton2, "Load encoder calibration")
+        'DecoderCalBrowseButton3
+        Me.DecoderCalBrowseButton3.Location = New System.Drawing.Point(448, 56)
+        Me.DecoderCalBrowseButton3.Name = "DecoderCalBrowseButton3"
+        Me.DecoderCalBrowseButton3.Size = New System.Drawing.Size(80, 23)
+        Me.DecoderCalBrowseButton3.TabIndex = 2
+        Me.DecoderCalBrowseButton3.Text = "Browse"
+        Me.ToolTip1.SetToolTip(Me.DecoderCalBrowseButton3, "Load decoder calibration")
         'Label2
         Me.Label2.Location = New System.Drawing.Point(16, 56)
         Me.Label2.Name = "Label2"
@@ -924,7 +924,7 @@ Partial Public Class Form1
         Me.TabPage2.Controls.Add(Me.MobileOutCalFileTextBox1)
         Me.TabPage2.Controls.Add(Me.DownlinkSetupLoadButton)
         Me.TabPage2.Controls.Add(Me.MobileOutCalValueTextBox1)
-        Me.TabPage2.Controls.Add(Me.DecoderCalButton32)
+        Me.TabPage2.Controls.Add(Me.DecoderCalButton2)
         Me.TabPage2.Controls.Add(Me.EncoderCalButton1)
         Me.TabPage2.Controls.Add(Me.EncoderCalValueTextBox1)
         Me.TabPage2.Controls.Add(Me.DecoderCalBrowseButton2)
@@ -1073,9 +1073,9 @@ Partial Public Class Form1
         Me.TabPage4.Controls.Add(Me.MobileLoopSetupTextBox)
         Me.TabPage4.Controls.Add(Me.MobileLoopIOCalButton)
         Me.TabPage4.Controls.Add(Me.EncoderCalFileTextBox2)
-        Me.TabPage4.Controls.Add(Me.EncoderCalBrowseButton2)
-        Me.TabPage4.Controls.Add(Me.DecoderCalFileTextBox3)
         Me.TabPage4.Controls.Add(Me.DecoderCalBrowseButton3)
+        Me.TabPage4.Controls.Add(Me.DecoderCalFileTextBox3)
+        Me.TabPage4.Controls.Add(Me.EncoderCalBrowseButton2)
         Me.TabPage4.Location = New System.Drawing.Point(4, 22)
         Me.TabPage4.Name = "TabPage4"
         Me.TabPage4.Size = New System.Drawing.Size(656, 414)
@@ -1159,7 +1159,7 @@ Partial Public Class Form1
 
 #End Region
 
-    Friend WithEvents EncoderCalBrowseButton2 As System.Windows.Forms.Button
+    Friend WithEvents DecoderCalBrowseButton3 As System.Windows.Forms.Button
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents UplinkSetupLoadButton As System.Windows.Forms.Button
@@ -1239,7 +1239,7 @@ Partial Public Class Form1
     Friend WithEvents WavFileClearButton3 As System.Windows.Forms.Button
     Friend WithEvents WavFileClearButton4 As System.Windows.Forms.Button
     Friend WithEvents EncoderCalButton1 As System.Windows.Forms.Button
-    Friend WithEvents DecoderCalButton32 As System.Windows.Forms.Button
+    Friend WithEvents DecoderCalButton2 As System.Windows.Forms.Button
     Friend WithEvents DecoderCalButton3 As System.Windows.Forms.Button
     Friend WithEvents EncoderCalButton2 As System.Windows.Forms.Button
     Friend WithEvents EncoderCalValueTextBox2 As System.Windows.Forms.TextBox

@@ -343,7 +343,7 @@ Partial Public Class Form1
         EncoderCalBrowse()
     End Sub
 
-    Private Sub EncoderCalBrowseButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EncoderCalBrowseButton2.Click
+    Private Sub DecoderCalBrowseButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DecoderCalBrowseButton3.Click
         DecoderCalBrowse()
     End Sub
 
@@ -363,7 +363,7 @@ Partial Public Class Form1
         MobileOutCalBrowse()
     End Sub
 
-    Private Sub DecoderCalBrowseButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DecoderCalBrowseButton3.Click
+    Private Sub EncoderCalBrowseButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EncoderCalBrowseButton2.Click
         EncoderCalBrowse()
     End Sub
 
@@ -468,7 +468,7 @@ Partial Public Class Form1
         DecoderCalibration()
     End Sub
 
-    Private Sub DecoderCalButton32_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DecoderCalButton32.Click
+    Private Sub DecoderCalButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DecoderCalButton2.Click
         DecoderCalibration()
     End Sub
 

@@ -104,7 +104,7 @@ Partial Public Class Form1
     Friend WithEvents DecoderCalBrowseButton1 As System.Windows.Forms.Button
     Friend WithEvents DecoderCalBrowseButton2 As System.Windows.Forms.Button
     Friend WithEvents EncoderCalBrowseButton1 As System.Windows.Forms.Button
-    Friend WithEvents DecoderCalBrowseButton3 As System.Windows.Forms.Button
+    Friend WithEvents EncoderCalBrowseButton2 As System.Windows.Forms.Button
 #End Region
 
 End Class

@@ -55,7 +55,7 @@ Public Class CalibrationTests
             Assert.True(Bench.Shown("Decoder calibration value missing"))
             Assert.DoesNotContain("MMEM", Bench.Log.ToString())
 
-            Bench.Click("DecoderCalButton32")
+            Bench.Click("DecoderCalButton2")
             Bench.Click("EncoderCalButton2", "encoder.ccl")
             Assert.Equal("446.68 mV", Bench.Text("EncoderCalValueTextBox1"))
             Assert.Equal("446.68 mV", Bench.Text("EncoderCalValueTextBox2"))

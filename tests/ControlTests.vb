@@ -28,8 +28,8 @@ Public Class ControlTests
     End Sub
 
     ''' <summary>
-    ''' On the mobile-loop tab the Browse beside the decoder value is EncoderCalBrowseButton2 and
-    ''' the one beside the encoder value is DecoderCalBrowseButton3.
+    ''' On the mobile-loop tab the Browse beside the decoder value is DecoderCalBrowseButton3 and
+    ''' the one beside the encoder value is EncoderCalBrowseButton2.
     ''' </summary>
     <Fact>
     Public Sub EachMobileLoopBrowseLoadsTheValueBesideIt()
@@ -37,11 +37,11 @@ Public Class ControlTests
             Bench.WriteFile("dec.ccl", "UPV_1GA50_CAL", "decoder", ".5")
             Bench.WriteFile("enc.ccl", "UPV_1GA50_CAL", "encoder", ".25")
             Dim Beside As Func(Of String, String, Boolean) = Function(Button, Box) Bench.Find(Of Button)(Button).Top = Bench.Find(Of TextBox)(Box).Top
-            Assert.True(Beside("EncoderCalBrowseButton2", "DecoderCalValueTextBox3"))
-            Assert.True(Beside("DecoderCalBrowseButton3", "EncoderCalValueTextBox2"))
+            Assert.True(Beside("DecoderCalBrowseButton3", "DecoderCalValueTextBox3"))
+            Assert.True(Beside("EncoderCalBrowseButton2", "EncoderCalValueTextBox2"))
 
-            Bench.Click("EncoderCalBrowseButton2", "dec.ccl")
-            Bench.Click("DecoderCalBrowseButton3", "enc.ccl")
+            Bench.Click("DecoderCalBrowseButton3", "dec.ccl")
+            Bench.Click("EncoderCalBrowseButton2", "enc.ccl")
             Assert.Equal("500 mV", Bench.Text("DecoderCalValueTextBox3"))
             Assert.Equal("250 mV", Bench.Text("EncoderCalValueTextBox2"))
             Assert.Empty(Bench.Messages)
