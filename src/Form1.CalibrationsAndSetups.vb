@@ -321,7 +321,7 @@ Partial Public Class Form1
                     Calib.ResetUPVErrorInfo()
                     ' The order of the calibration values and filters must stay paired with the
                     ' leading two arguments. Downlink and network loop use other pairings.
-                    Calib.LoadSetup(1, 2, MobileInCalValue, DecoderCalValue, UplinkSetupTextBox.Text, _
+                    Calib.LoadSetup(SignalSources.Generator, SignalSources.CMUP532, MobileInCalValue, DecoderCalValue, UplinkSetupTextBox.Text, _
                         WavFileTextBox1.Text, dBFSUpDown1.Value(), calfilter, String.Empty, FSCheckBox1.Checked)
                     If Calib.UPVError Then
                         MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -376,7 +376,7 @@ Partial Public Class Form1
                         ' are drawn before the instrument call takes over the UI thread.
                         Application.DoEvents()
                         Calib.ResetUPVErrorInfo()
-                        Calib.LoadSetup(1, 2, MobileInCalValue, DecoderCalValue, UplinkSetupTextBox.Text, _
+                        Calib.LoadSetup(SignalSources.Generator, SignalSources.CMUP532, MobileInCalValue, DecoderCalValue, UplinkSetupTextBox.Text, _
                         WavFileTextBox1.Text, dBFSUpDown1.Value(), calfilter, String.Empty, FSCheckBox1.Checked)
                         If Calib.UPVError Then
                             MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -422,7 +422,7 @@ Partial Public Class Form1
                 Calib.ResetUPVErrorInfo()
                 ' FSCheckBox1 applies to all three setup types, while each type reads its own wav
                 ' box and dBFS control.
-                Calib.LoadSetup(2, 1, EncoderCalValue, MobileOutCalValue, DownlinkSetupTextBox.Text, _
+                Calib.LoadSetup(SignalSources.CMUP532, SignalSources.Generator, EncoderCalValue, MobileOutCalValue, DownlinkSetupTextBox.Text, _
                 WavFileTextBox2.Text, dBFSUpDown2.Value(), String.Empty, calfilter, FSCheckBox1.Checked)
                 If Calib.UPVError Then
                     MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -466,7 +466,7 @@ Partial Public Class Form1
                     DownlinkSetupTextBox.Text = .FileName
                     Application.DoEvents()
                     Calib.ResetUPVErrorInfo()
-                    Calib.LoadSetup(2, 1, EncoderCalValue, MobileOutCalValue, DownlinkSetupTextBox.Text, _
+                    Calib.LoadSetup(SignalSources.CMUP532, SignalSources.Generator, EncoderCalValue, MobileOutCalValue, DownlinkSetupTextBox.Text, _
                     WavFileTextBox2.Text, dBFSUpDown2.Value(), String.Empty, calfilter, FSCheckBox1.Checked)
                     If Calib.UPVError Then
                         MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -511,7 +511,7 @@ Partial Public Class Form1
                     Calib.ResetUPVErrorInfo()
                     ' The first calibration value is mobile input and the second is mobile output,
                     ' matching the generator and analyzer filters that follow.
-                    Calib.LoadSetup(1, 1, MobileInCalValue, MobileOutCalValue, NetworkLoopSetupTextBox.Text, _
+                    Calib.LoadSetup(SignalSources.Generator, SignalSources.Generator, MobileInCalValue, MobileOutCalValue, NetworkLoopSetupTextBox.Text, _
                         WavFileTextBox3.Text, dBFSUpDown3.Value(), gencalfilter, ancalfilter, FSCheckBox1.Checked)
                     If Calib.UPVError Then
                         MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -58,7 +58,7 @@ Partial Public Class Form1
                         Calib.ResetUPVErrorInfo()
                         ' The network loop passes both filter settings. The mobile loop calls pass
                         ' empty ones.
-                        Calib.LoadSetup(1, 1, MobileInCalValue, MobileOutCalValue, NetworkLoopSetupTextBox.Text, WavFileTextBox3.Text, dBFSUpDown3.Value, GenFilt, AnFilt, FSCheckBox1.Checked)
+                        Calib.LoadSetup(SignalSources.Generator, SignalSources.Generator, MobileInCalValue, MobileOutCalValue, NetworkLoopSetupTextBox.Text, WavFileTextBox3.Text, dBFSUpDown3.Value, GenFilt, AnFilt, FSCheckBox1.Checked)
                         If Calib.UPVError = True Then
                             MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             ' On an analyzer error the measurement is not started and the window
@@ -110,7 +110,7 @@ Partial Public Class Form1
             ' A missing file is reported only when both calibration values are present.
             If System.IO.File.Exists(MobileLoopSetupTextBox.Text) Then
                 Calib.ResetUPVErrorInfo()
-                Calib.LoadSetup(2, 2, EncoderCalValue, DecoderCalValue, MobileLoopSetupTextBox.Text, WavFileTextBox4.Text, dBFSUpDown4.Value, String.Empty, String.Empty, FSCheckBox1.Checked)
+                Calib.LoadSetup(SignalSources.CMUP532, SignalSources.CMUP532, EncoderCalValue, DecoderCalValue, MobileLoopSetupTextBox.Text, WavFileTextBox4.Text, dBFSUpDown4.Value, String.Empty, String.Empty, FSCheckBox1.Checked)
                 If Calib.UPVError = True Then
                     MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
@@ -149,7 +149,7 @@ Partial Public Class Form1
                 ' Repaints the new path before the setup loads.
                 Application.DoEvents()
                 Calib.ResetUPVErrorInfo()
-                Calib.LoadSetup(2, 2, EncoderCalValue, DecoderCalValue, MobileLoopSetupTextBox.Text, WavFileTextBox4.Text, dBFSUpDown4.Value, String.Empty, String.Empty, FSCheckBox1.Checked)
+                Calib.LoadSetup(SignalSources.CMUP532, SignalSources.CMUP532, EncoderCalValue, DecoderCalValue, MobileLoopSetupTextBox.Text, WavFileTextBox4.Text, dBFSUpDown4.Value, String.Empty, String.Empty, FSCheckBox1.Checked)
                 If Calib.UPVError = True Then
                     MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
@@ -183,9 +183,8 @@ Partial Public Class Form1
             MessageBox.Show("Set CMU speech codec to 'Handset Low'!", "Uplink In/Out Calibration", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             Calib.ResetUPVErrorInfo()
-            ' The numeric arguments are 1, 2 here, 2, 1 for downlink and 1, 1 for network loop.
             ' All runs use LoopCal.SET from WorkingDir.
-            Result = Calib.InOutCal(WorkingDir & "\LoopCal.SET", 1, 2, GenFilt, AnFilt)
+            Result = Calib.InOutCal(WorkingDir & "\LoopCal.SET", SignalSources.Generator, SignalSources.CMUP532, GenFilt, AnFilt)
             If Calib.UPVError = True Then
                 MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
@@ -290,7 +289,7 @@ Partial Public Class Form1
             MessageBox.Show("Set CMU speech codec to 'Handset Low'!", "Uplink In/Out Calibration", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             Calib.ResetUPVErrorInfo()
-            Result = Calib.InOutSpeechCal(WorkingDir & "\LoopCal.SET", 1, 2, GenFilt, AnFilt)
+            Result = Calib.InOutSpeechCal(WorkingDir & "\LoopCal.SET", SignalSources.Generator, SignalSources.CMUP532, GenFilt, AnFilt)
             If Calib.UPVError = True Then
                 MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
@@ -374,7 +373,7 @@ Partial Public Class Form1
         MessageBox.Show("Set CMU speech codec to 'Handset Low'!", "Downlink In/Out Calibration", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Calib.ResetUPVErrorInfo()
-        Result = Calib.InOutCal(WorkingDir & "\LoopCal.SET", 2, 1, String.Empty, AnFilt)
+        Result = Calib.InOutCal(WorkingDir & "\LoopCal.SET", SignalSources.CMUP532, SignalSources.Generator, String.Empty, AnFilt)
         If Calib.UPVError = True Then
             MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -444,7 +443,7 @@ Partial Public Class Form1
         MessageBox.Show("Set CMU speech codec to 'Handset Low'!", "Downlink In/Out Calibration", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Calib.ResetUPVErrorInfo()
-        Result = Calib.InOutSpeechCal(WorkingDir & "\LoopCal.SET", 2, 1, String.Empty, AnFilt)
+        Result = Calib.InOutSpeechCal(WorkingDir & "\LoopCal.SET", SignalSources.CMUP532, SignalSources.Generator, String.Empty, AnFilt)
         If Calib.UPVError = True Then
             MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -515,7 +514,7 @@ Partial Public Class Form1
         MessageBox.Show("Set CMU speech codec to 'Loopback'!", "Network Loop In/Out Calibration", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Calib.ResetUPVErrorInfo()
-        Result = Calib.InOutCal(WorkingDir & "\LoopCal.SET", 1, 1, GenFilt, AnFilt)
+        Result = Calib.InOutCal(WorkingDir & "\LoopCal.SET", SignalSources.Generator, SignalSources.Generator, GenFilt, AnFilt)
         If Calib.UPVError = True Then
             MessageBox.Show(Calib.UPVErrorMessage, "UPV Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
