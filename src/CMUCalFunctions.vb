@@ -860,7 +860,7 @@ Public Class CMUCalFunctions
         Dim TempDeviation As Double
         Dim MinDeviation As Double = 1000
 
-        Dim Corrupt As Boolean = False
+        Dim Valid As Boolean = False
 
 
         Try
@@ -954,10 +954,10 @@ Public Class CMUCalFunctions
                 End If
             Next n21
 
-            ' Corrupt is True only when the chosen ascending slope lies strictly between 0.8 and
+            ' Valid is True only when the chosen ascending slope lies strictly between 0.8 and
             ' 1.2; only then are A and B computed.
-            Corrupt = mArray(m) > 0.8 And mArray(m) < 1.2
-            If Corrupt Then
+            Valid = mArray(m) > 0.8 And mArray(m) < 1.2
+            If Valid Then
 
                 'Value pair A,B
                 InOutCal.AValue = 10 ^ ((3 + TempDbmArray(m2) - nArray2(m)) / mArray(m) / 20)
@@ -997,7 +997,7 @@ Public Class CMUCalFunctions
         Dim m, m2, n21 As Byte
         Dim TempDeviation As Double
         Dim MinDeviation As Double = 1000
-        Dim Corrupt As Boolean = False
+        Dim Valid As Boolean = False
         Const ref_level As Double = 24.7
 
         Try
@@ -1102,8 +1102,8 @@ Public Class CMUCalFunctions
             Next n21
 
 
-            Corrupt = TempMArray(m) > 0.8 And TempMArray(m) < 1.2
-            If Corrupt Then
+            Valid = TempMArray(m) > 0.8 And TempMArray(m) < 1.2
+            If Valid Then
 
                 'Value pair A,B
                 InOutSpeechCal.AValue = 10 ^ ((3 + TempDbmArray2(m2) - TempDbmArray(m)) / TempMArray(m) / 20)
@@ -1145,7 +1145,7 @@ Public Class CMUCalFunctions
         Dim m, n21 As Byte
         Dim TempDeviation As Double
         Dim MinDeviation As Double = 1000
-        Dim Corrupt As Boolean = False
+        Dim Valid As Boolean = False
         Try
             If Not InitiateUpx("localhost") Then InOutSpeechCal2.AValue = NaN : InOutSpeechCal2.BValue = NaN : Exit Function
             With MeasureBox
@@ -1221,15 +1221,15 @@ Public Class CMUCalFunctions
             Do
                 n21 = n21 + 1
             Loop Until n21 > 40 OrElse IOArray(n21) < TempDbmArray(m) + TempMArray(m) * OutArray(n21) - 1
-            ' Corrupt is True only when the fitted slope lies between 0.8 and 1.2 and a
+            ' Valid is True only when the fitted slope lies between 0.8 and 1.2 and a
             ' compression point was found inside the sweep. Otherwise both values become the
             ' failure constant.
-            Corrupt = TempMArray(m) > 0.8 And TempMArray(m) < 1.2 And n21 < 41
+            Valid = TempMArray(m) > 0.8 And TempMArray(m) < 1.2 And n21 < 41
             ' The chord through the first point below the line and its predecessor is intersected
             ' with the fitted line lowered by 1 dB: x = (IO(n) - g*Out(n) - b + 1) / (a - g). If
             ' the chord slope equals the fitted slope, this divides by zero and gives Infinity or
             ' NaN rather than an exception.
-            If Corrupt Then
+            If Valid Then
                 'calculates gain at n21 output level
                 tmp_gain = (IOArray(n21) - IOArray(n21 - 1)) / (OutArray(n21) - OutArray(n21 - 1))
                 'calculates output level at 1 dB compression point
