@@ -35,7 +35,6 @@ Public Class CMUCalFunctions
         'Input is a IP address or Instrument name. Return value = true means function executed
         'successfully, false means it failed and statements after method
         'call will not be executed.
-        Dim Result As String = String.Empty
         Dim SysErr As String
         Dim Finished As Boolean = False
         Dim Count As Integer = 0
@@ -256,12 +255,10 @@ Public Class CMUCalFunctions
     Public Function DecoderCal(ByVal SetupFile As String) As Double
         Dim Values(9) As Double
         Dim Value As Double
-        Dim ErrorMessage As String
         Dim n, m As Integer
         Dim Answer As String
         Dim Stable As Boolean = False
         Dim StartTime As Integer
-        Dim CalibratedValue As Boolean = False
 
         Dim MaxValue As Double
         Dim MinValue As Double
@@ -350,22 +347,18 @@ Public Class CMUCalFunctions
         Dim Value As Double
         Dim StartGain, DeltaGain As Double
 
-        Dim ErrorMessage As String
         Dim n As Integer
         Dim m As Integer
         Dim Answer As String
         Dim Stable As Boolean = False
         Dim StartTime As Integer
-        Dim CalibratedValue As Boolean = False
 
         Dim MaxValue As Double
         Dim MinValue As Double
 
         Dim SignalLevel(9) As Double
-        Dim MinSignalValue As Double = 1000000000
 
         Dim LoopFinished As Boolean
-        Dim CalValue As Double
 
         EncoderCal = NaN
         StartGain = -40
@@ -478,26 +471,21 @@ Public Class CMUCalFunctions
         End Try
 
         'Finished, so close tx
-        CalValue = EncoderCal
         CloseUpx()
 
         With MeasureBox
             .Hide()
         End With
         System.Windows.Forms.Application.DoEvents()
-        Return CalValue
 
     End Function
 
     '#######################################################################################
 
     Public Function MobileOutputCal(ByVal SetupFile As String, ByVal EncoderCalValue As Double) As Double
-        Dim ErrorMessage As String
-        Dim n As Integer
 
         Dim Answer As String
         Dim DblValue As Double
-        Dim Value As Double
 
         MobileOutputCal = NaN
         Try
@@ -549,21 +537,11 @@ Public Class CMUCalFunctions
     Public Function MobileInputCal(ByVal SetupFile As String, ByVal DecoderCalValue As Double, _
                 ByVal FilterFile As String) As Double
 
-        Dim Gain As Double
         Dim n As Integer
         Dim Answer As String
         Dim Value As Double
         Dim DeltaValue As Double
-        Dim LastGain As Double
-        Dim DeltaGain As Double
         Dim SameValues As Byte
-
-        Dim SignalLevel(9) As Double
-        Dim Values(9) As Double
-        Dim SignalValue As Double
-        Dim MinValue As Double = 1000000000
-        Dim Stable As Boolean = False
-        Dim CalibratedValue As Boolean = False
 
         Dim StartGain As Double
         StartGain = -60
@@ -657,14 +635,12 @@ Public Class CMUCalFunctions
 
     Public Function MobileInputSpeechCal(ByVal SetupFile As String, ByVal DecoderCalValue As Double, _
                                         ByVal FilterFile As String, ByVal ReducedLevel As Boolean) As Double
-        Dim in_Level, out_Level As Double 'in dBV
+        Dim in_Level As Double 'in dBV
         Dim Gain As Double
-        Dim n As Integer
         Dim Answer As String
         Dim Value As Double
         Dim LastValue As Double
         Dim LastGain As Double
-        Dim DeltaGain As Double
 
         Dim SameValues As Byte
 
@@ -844,9 +820,7 @@ Public Class CMUCalFunctions
 
     Public Function InOutCal(ByVal SetupFile As String, ByVal Output As Byte, ByVal Input As Byte, _
         ByVal GenFilterFile As String, ByVal AnFilterFile As String) As ValuePair
-        Dim n As Integer
         Dim Answer As String
-        Dim Value As Double
         Dim mArray(40) As Double
         Dim nArray(40) As Double
         Dim OutArray(40) As Double
@@ -857,7 +831,6 @@ Public Class CMUCalFunctions
         Dim TempDbmArray(40) As Double
         Dim m, m2, n21 As Byte
 
-        Dim TempDeviation As Double
         Dim MinDeviation As Double = 1000
 
         Dim Valid As Boolean = False
@@ -983,9 +956,7 @@ Public Class CMUCalFunctions
     End Function
     Public Function InOutSpeechCal(ByVal SetupFile As String, ByVal Output As Byte, _
     ByVal Input As Byte, ByVal GenFilterFile As String, ByVal AnFilterFile As String) As ValuePair
-        Dim n As Integer
         Dim Answer As String
-        Dim Value As Double
         Dim IOArray(30) As Double
         Dim IOArray2(30) As Double
         Dim OutArray(30) As Double
@@ -995,7 +966,6 @@ Public Class CMUCalFunctions
         Dim TempDbmArray(30) As Double
         Dim TempDbmArray2(30) As Double
         Dim m, m2, n21 As Byte
-        Dim TempDeviation As Double
         Dim MinDeviation As Double = 1000
         Dim Valid As Boolean = False
         Const ref_level As Double = 24.7
@@ -1131,19 +1101,13 @@ Public Class CMUCalFunctions
     End Function
     Public Function InOutSpeechCal2(ByVal SetupFile As String, ByVal Output As Byte, _
     ByVal Input As Byte) As ValuePair
-        Dim n As Integer
         Dim Answer As String
-        Dim Value As Double
         Dim IOArray(40) As Double
-        Dim IOArray2(40) As Double
-        Dim IOArray3(40) As Double
         Dim OutArray(40) As Double
         Dim OutArray2(40) As Double
-        Dim OutArray3(40) As Double
         Dim TempMArray(40) As Double
         Dim TempDbmArray(40) As Double
         Dim m, n21 As Byte
-        Dim TempDeviation As Double
         Dim MinDeviation As Double = 1000
         Dim Valid As Boolean = False
         Try
@@ -1271,10 +1235,6 @@ Public Class CMUCalFunctions
 
     Public Sub LoadSetup(ByVal Output As Byte, ByVal Input As Byte, ByVal OutCal As Double, ByVal InCal As Double, ByVal SetupFile As String, ByVal SignalFile As String, ByVal Gain As Double, _
                     ByVal GenFiltFile As String, ByVal AnFiltFile As String, ByVal ScaleToFS As Boolean)
-
-        Dim Answer As String
-        Dim Value As Double
-
 
         Try
             'to check the existence of the file
