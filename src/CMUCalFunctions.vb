@@ -890,10 +890,8 @@ Public Class CMUCalFunctions
             ' below 1000.
             For n21 = 0 To 20
 
-                Dim Temp1() As Double = SubArray(OutArray, n21, 10)
-                Dim Temp2() As Double = SubArray(nArray, n21, 10)
-                Regression(Temp1, _
-                    Temp2, _
+                Regression(SubArray(OutArray, n21, 10), _
+                    SubArray(nArray, n21, 10), _
                     mArray(n21), _
                     nArray2(n21), _
                     OutArray2(n21))
@@ -913,10 +911,8 @@ Public Class CMUCalFunctions
             ' never enter the saturation fit. m2 keeps the window with the lowest residual below
             ' 100, or stays 0.
             For n21 = 4 To 20
-                Dim Temp1() As Double = SubArray(OutArray, 40 - n21 - 1, n21)
-                Dim Temp2() As Double = SubArray(nArray, 40 - n21 - 1, n21)
-                Regression(Temp1, _
-                    Temp2, _
+                Regression(SubArray(OutArray, 40 - n21 - 1, n21), _
+                    SubArray(nArray, 40 - n21 - 1, n21), _
                     mArray2(n21), _
                     TempDbmArray(n21), _
                     TempMArray(n21))
@@ -1034,10 +1030,8 @@ Public Class CMUCalFunctions
             ' index 24 (-2 dBV).
             For n21 = 0 To 15
 
-                Dim Temp1() As Double = SubArray(OutArray, n21, 10)
-                Dim Temp2() As Double = SubArray(IOArray, n21, 10)
-                Regression(Temp1, _
-                    Temp2, _
+                Regression(SubArray(OutArray, n21, 10), _
+                    SubArray(IOArray, n21, 10), _
                     TempMArray(n21), _
                     TempDbmArray(n21), _
                     OutArray2(n21))
@@ -1057,10 +1051,8 @@ Public Class CMUCalFunctions
             ' Windows of 4 to 20 points all end at index 28 (+6 dBV), so indexes 29 and 30 are
             ' left out.
             For n21 = 4 To 20
-                Dim Temp1() As Double = SubArray(OutArray, 30 - n21 - 1, n21)
-                Dim Temp2() As Double = SubArray(IOArray, 30 - n21 - 1, n21)
-                Regression(Temp1, _
-                    Temp2, _
+                Regression(SubArray(OutArray, 30 - n21 - 1, n21), _
+                    SubArray(IOArray, 30 - n21 - 1, n21), _
                     OutArray3(n21), _
                     TempDbmArray2(n21), _
                     IOArray2(n21))
@@ -1158,10 +1150,8 @@ Public Class CMUCalFunctions
             ' keeping the smallest mean squared residual in m.
             For n21 = 0 To 20
 
-                Dim Temp1() As Double = SubArray(OutArray, n21, 10)
-                Dim Temp2() As Double = SubArray(IOArray, n21, 10)
-                Regression(Temp1, _
-                    Temp2, _
+                Regression(SubArray(OutArray, n21, 10), _
+                    SubArray(IOArray, n21, 10), _
                     TempMArray(n21), _
                     TempDbmArray(n21), _
                     OutArray2(n21))
