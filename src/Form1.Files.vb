@@ -484,32 +484,28 @@ Partial Public Class Form1
         Try
             ' OpenFileDialog1 is shared by the browse routines, so Title, Filter and the start
             ' location are set again each time.
-            Dim OpenFileDlg As OpenFileDialog = OpenFileDialog1
             ' A file that still exists is preselected. Otherwise the dialog opens in the working
             ' directory.
             If File.Exists(Me.DecoderCalFileTextBox1.Text) Then
-                OpenFileDlg.FileName = Me.DecoderCalFileTextBox1.Text
+                OpenFileDialog1.FileName = Me.DecoderCalFileTextBox1.Text
             Else
-                OpenFileDlg.InitialDirectory = WorkingDir
+                OpenFileDialog1.InitialDirectory = WorkingDir
             End If
-            OpenFileDlg.Title = "Load Decoder Calibration"
-            OpenFileDlg.Filter = "UPV Calibration Files (*.ccl)|*.ccl"
-            If OpenFileDlg.ShowDialog() = DialogResult.OK Then
-                CalValue = LoadCalFile(OpenFileDlg.FileName, _
+            OpenFileDialog1.Title = "Load Decoder Calibration"
+            OpenFileDialog1.Filter = "UPV Calibration Files (*.ccl)|*.ccl"
+            If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
+                CalValue = LoadCalFile(OpenFileDialog1.FileName, _
                 "decoder", FilterFile)
                 If CalValue < NaN Then
                     DecoderCalValue = CalValue
-                    DecoderCalFileTextBox1.Text = OpenFileDlg.FileName
-                    DecoderCalFileTextBox2.Text = OpenFileDlg.FileName
-                    DecoderCalFileTextBox3.Text = OpenFileDlg.FileName
+                    DecoderCalFileTextBox1.Text = OpenFileDialog1.FileName
+                    DecoderCalFileTextBox2.Text = OpenFileDialog1.FileName
+                    DecoderCalFileTextBox3.Text = OpenFileDialog1.FileName
                     DecoderCalValueTextBox1.Text = (1000.0 * DecoderCalValue).ToString("#.## mV")
                     DecoderCalValueTextBox2.Text = (1000.0 * DecoderCalValue).ToString("#.## mV")
                     DecoderCalValueTextBox3.Text = (1000.0 * DecoderCalValue).ToString("#.## mV")
                 End If
             End If
-            ' This clears only the local reference. OpenFileDialog1 stays on the form for the next
-            ' browse.
-            OpenFileDlg = Nothing
         Catch ex As Exception
             MessageBox.Show("Decoder calibration could not be loaded.", "Browse Decoder Calibration", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
@@ -523,26 +519,24 @@ Partial Public Class Form1
         Dim CalValue As Double
         Dim FilterFile As String
         Try
-            Dim OpenFileDlg As OpenFileDialog = OpenFileDialog1
             If File.Exists(EncoderCalFileTextBox1.Text) Then
-                OpenFileDlg.FileName = EncoderCalFileTextBox1.Text
+                OpenFileDialog1.FileName = EncoderCalFileTextBox1.Text
             Else
-                OpenFileDlg.InitialDirectory = WorkingDir
+                OpenFileDialog1.InitialDirectory = WorkingDir
             End If
-            OpenFileDlg.Title = "Load Encoder Calibration"
-            OpenFileDlg.Filter = "UPV Calibration Files (*.ccl)|*.ccl"
-            If OpenFileDlg.ShowDialog() = DialogResult.OK Then
-                CalValue = LoadCalFile(OpenFileDlg.FileName, _
+            OpenFileDialog1.Title = "Load Encoder Calibration"
+            OpenFileDialog1.Filter = "UPV Calibration Files (*.ccl)|*.ccl"
+            If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
+                CalValue = LoadCalFile(OpenFileDialog1.FileName, _
                 "encoder", FilterFile)
                 If CalValue < NaN Then
                     EncoderCalValue = CalValue
-                    EncoderCalFileTextBox1.Text = OpenFileDlg.FileName
-                    EncoderCalFileTextBox2.Text = OpenFileDlg.FileName
+                    EncoderCalFileTextBox1.Text = OpenFileDialog1.FileName
+                    EncoderCalFileTextBox2.Text = OpenFileDialog1.FileName
                     EncoderCalValueTextBox1.Text = (1000.0 * EncoderCalValue).ToString("#.## mV")
                     EncoderCalValueTextBox2.Text = (1000.0 * EncoderCalValue).ToString("#.## mV")
                 End If
             End If
-            OpenFileDlg = Nothing
         Catch ex As Exception
             MessageBox.Show("Encoder calibration could not be loaded.", "Browse Encoder Calibration", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
