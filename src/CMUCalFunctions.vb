@@ -93,12 +93,9 @@ Public Class CMUCalFunctions
         'Wait for the response
         Do
             SysErr = UPV.Read()
-            If SysErr = String.Empty Then
-            End If
         Loop While SysErr = String.Empty
 
-        If SysErr.StartsWith("0") Then
-        Else
+        If Not SysErr.StartsWith("0") Then
             _UPVError = True
             _UPVErrorMessage = SysErr
         End If
@@ -127,12 +124,9 @@ Public Class CMUCalFunctions
             'Wait for the response
             Do
                 SysErr = UPV.Read()
-                If SysErr = String.Empty Then
-                End If
             Loop While SysErr = String.Empty
 
-            If SysErr.StartsWith("0") Then
-            Else
+            If Not SysErr.StartsWith("0") Then
                 _UPVError = True
                 _UPVErrorMessage = SysErr
             End If
