@@ -648,7 +648,7 @@ Public Class CMUCalFunctions
         SameValues = 0
 
         'The input level is the input level for idle tone
-        voltage_offset = DecoderCalValue / (10 ^ 0.9570000000000001 * 10 ^ 0.1915)
+        voltage_offset = DecoderCalValue / (10 ^ (19.14 / 20) * 10 ^ 0.1915)
 
         Try
             If ReducedLevel = True Then voltage_offset = DecoderCalValue / (10 ^ 1.457 * 10 ^ 0.1915)
@@ -785,7 +785,7 @@ Public Class CMUCalFunctions
             Else
                 ' Example: Gain 0.5 V gives 0.5 * 14.08 * 0.0301, about 0.212. ReducedLevel adds
                 ' 10 dB, a factor of about 3.162.
-                MobileInputSpeechCal = Gain * 10 ^ 0.9570000000000001 * 10 ^ 0.1915 * 0.0301
+                MobileInputSpeechCal = Gain * 10 ^ (19.14 / 20) * 10 ^ 0.1915 * 0.0301
                 If ReducedLevel = True Then
                     MobileInputSpeechCal = MobileInputSpeechCal * 10 ^ (10 / 20)
                 End If
