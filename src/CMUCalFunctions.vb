@@ -815,14 +815,14 @@ Public Class CMUCalFunctions
     Public Function InOutCal(ByVal SetupFile As String, ByVal Output As Byte, ByVal Input As Byte, _
         ByVal GenFilterFile As String, ByVal AnFilterFile As String) As ValuePair
         Dim Answer As String
-        Dim mArray(40) As Double
-        Dim nArray(40) As Double
+        Dim Slopes(40) As Double
+        Dim IOArray(40) As Double
         Dim OutArray(40) As Double
-        Dim mArray2(40) As Double
-        Dim nArray2(40) As Double
-        Dim OutArray2(40) As Double
-        Dim TempMArray(40) As Double
-        Dim TempDbmArray(40) As Double
+        Dim SaturationSlopes(40) As Double
+        Dim Intercepts(40) As Double
+        Dim Deviations(40) As Double
+        Dim SaturationDeviations(40) As Double
+        Dim SaturationIntercepts(40) As Double
         Dim m, m2, n21 As Byte
 
         Dim MinDeviation As Double = 1000
@@ -867,15 +867,13 @@ Public Class CMUCalFunctions
                 UPVCommand("SOURce:VOLTage " & OutArray(40 - n21).ToString & " DBV")
                 UPVCommand("INIT:CONT OFF;*WAI")
                 Answer = UPVQuery("SENS:DATA" & Input.ToString & "?")
-                nArray(40 - n21) = Val(Answer)
+                IOArray(40 - n21) = Val(Answer)
             Next n21
             ' The properties receive these arrays themselves. An exception during the sweep skips
             ' this assignment and leaves the previous curve in place.
             _IOCurveXValues = OutArray
-            _IOCurveYValues = nArray
+            _IOCurveYValues = IOArray
             'Ascending branch
-            'Load IOArray in mArray, nArray
-            'Start in mArray(40) and nArray(40)
             MeasureBox.InfoText = "calculating ascending line"
             System.Windows.Forms.Application.DoEvents()
 
@@ -885,13 +883,13 @@ Public Class CMUCalFunctions
             For n21 = 0 To 20
 
                 Regression(SubArray(OutArray, n21, 10), _
-                    SubArray(nArray, n21, 10), _
-                    mArray(n21), _
-                    nArray2(n21), _
-                    OutArray2(n21))
+                    SubArray(IOArray, n21, 10), _
+                    Slopes(n21), _
+                    Intercepts(n21), _
+                    Deviations(n21))
 
-                If OutArray2(n21) < MinDeviation Then
-                    MinDeviation = OutArray2(n21)
+                If Deviations(n21) < MinDeviation Then
+                    MinDeviation = Deviations(n21)
                     m = n21
                 End If
             Next n21
@@ -906,25 +904,25 @@ Public Class CMUCalFunctions
             ' 100, or stays 0.
             For n21 = 4 To 20
                 Regression(SubArray(OutArray, 40 - n21 - 1, n21), _
-                    SubArray(nArray, 40 - n21 - 1, n21), _
-                    mArray2(n21), _
-                    TempDbmArray(n21), _
-                    TempMArray(n21))
+                    SubArray(IOArray, 40 - n21 - 1, n21), _
+                    SaturationSlopes(n21), _
+                    SaturationIntercepts(n21), _
+                    SaturationDeviations(n21))
 
-                If TempMArray(n21) < MinDeviation Then
-                    MinDeviation = TempMArray(n21)
+                If SaturationDeviations(n21) < MinDeviation Then
+                    MinDeviation = SaturationDeviations(n21)
                     m2 = n21
                 End If
             Next n21
 
             ' Valid is True only when the chosen ascending slope lies strictly between 0.8 and
             ' 1.2; only then are A and B computed.
-            Valid = mArray(m) > 0.8 And mArray(m) < 1.2
+            Valid = Slopes(m) > 0.8 And Slopes(m) < 1.2
             If Valid Then
 
                 'Value pair A,B
-                InOutCal.AValue = 10 ^ ((3 + TempDbmArray(m2) - nArray2(m)) / mArray(m) / 20)
-                InOutCal.BValue = 10 ^ ((3 + TempDbmArray(m2)) / 20)
+                InOutCal.AValue = 10 ^ ((3 + SaturationIntercepts(m2) - Intercepts(m)) / Slopes(m) / 20)
+                InOutCal.BValue = 10 ^ ((3 + SaturationIntercepts(m2)) / 20)
             Else
                 MessageBox.Show("No signal." & vbCrLf & _
                                 "Check connections and re-try!", "In/Out Calibration", _
@@ -948,13 +946,13 @@ Public Class CMUCalFunctions
     ByVal Input As Byte, ByVal GenFilterFile As String, ByVal AnFilterFile As String) As ValuePair
         Dim Answer As String
         Dim IOArray(30) As Double
-        Dim IOArray2(30) As Double
+        Dim SaturationDeviations(30) As Double
         Dim OutArray(30) As Double
-        Dim OutArray2(30) As Double
-        Dim OutArray3(30) As Double
-        Dim TempMArray(30) As Double
-        Dim TempDbmArray(30) As Double
-        Dim TempDbmArray2(30) As Double
+        Dim Deviations(30) As Double
+        Dim SaturationSlopes(30) As Double
+        Dim Slopes(30) As Double
+        Dim Intercepts(30) As Double
+        Dim SaturationIntercepts(30) As Double
         Dim m, m2, n21 As Byte
         Dim MinDeviation As Double = 1000
         Dim Valid As Boolean = False
@@ -1016,8 +1014,6 @@ Public Class CMUCalFunctions
             _IOCurveXValues = OutArray
             _IOCurveYValues = IOArray
             'Ascending branch
-            'Load IOArray in mArray, nArray
-            'Start in mArray(40) and nArray(40)
             MeasureBox.InfoText = "calculating ascending line"
             System.Windows.Forms.Application.DoEvents()
             ' Only 16 ascending windows are tried; the last one starts at index 15 and ends at
@@ -1026,12 +1022,12 @@ Public Class CMUCalFunctions
 
                 Regression(SubArray(OutArray, n21, 10), _
                     SubArray(IOArray, n21, 10), _
-                    TempMArray(n21), _
-                    TempDbmArray(n21), _
-                    OutArray2(n21))
+                    Slopes(n21), _
+                    Intercepts(n21), _
+                    Deviations(n21))
 
-                If OutArray2(n21) < MinDeviation Then
-                    MinDeviation = OutArray2(n21)
+                If Deviations(n21) < MinDeviation Then
+                    MinDeviation = Deviations(n21)
                     m = n21
                 End If
             Next n21
@@ -1047,23 +1043,23 @@ Public Class CMUCalFunctions
             For n21 = 4 To 20
                 Regression(SubArray(OutArray, 30 - n21 - 1, n21), _
                     SubArray(IOArray, 30 - n21 - 1, n21), _
-                    OutArray3(n21), _
-                    TempDbmArray2(n21), _
-                    IOArray2(n21))
+                    SaturationSlopes(n21), _
+                    SaturationIntercepts(n21), _
+                    SaturationDeviations(n21))
 
-                If IOArray2(n21) < MinDeviation Then
-                    MinDeviation = IOArray2(n21)
+                If SaturationDeviations(n21) < MinDeviation Then
+                    MinDeviation = SaturationDeviations(n21)
                     m2 = n21
                 End If
             Next n21
 
 
-            Valid = TempMArray(m) > 0.8 And TempMArray(m) < 1.2
+            Valid = Slopes(m) > 0.8 And Slopes(m) < 1.2
             If Valid Then
 
                 'Value pair A,B
-                InOutSpeechCal.AValue = 10 ^ ((3 + TempDbmArray2(m2) - TempDbmArray(m)) / TempMArray(m) / 20)
-                InOutSpeechCal.BValue = 10 ^ ((3 + TempDbmArray2(m2)) / 20)
+                InOutSpeechCal.AValue = 10 ^ ((3 + SaturationIntercepts(m2) - Intercepts(m)) / Slopes(m) / 20)
+                InOutSpeechCal.BValue = 10 ^ ((3 + SaturationIntercepts(m2)) / 20)
             Else
                 MessageBox.Show("No signal." & vbCrLf & _
                                 "Check connections and re-try!", "In/Out Calibration", _
@@ -1090,9 +1086,9 @@ Public Class CMUCalFunctions
         Dim Answer As String
         Dim IOArray(40) As Double
         Dim OutArray(40) As Double
-        Dim OutArray2(40) As Double
-        Dim TempMArray(40) As Double
-        Dim TempDbmArray(40) As Double
+        Dim Deviations(40) As Double
+        Dim Slopes(40) As Double
+        Dim Intercepts(40) As Double
         Dim m, n21 As Byte
         Dim MinDeviation As Double = 1000
         Dim Valid As Boolean = False
@@ -1136,8 +1132,6 @@ Public Class CMUCalFunctions
             _IOCurveXValues = OutArray
             _IOCurveYValues = IOArray
             'Ascending branch
-            'Load IOArray in mArray, nArray
-            'Start in mArray(40) and nArray(40)
             MeasureBox.InfoText = "calculating ascending line"
             System.Windows.Forms.Application.DoEvents()
             ' Same ascending fit as InOutCal: 21 ten-point windows starting at indexes 0 to 20,
@@ -1146,12 +1140,12 @@ Public Class CMUCalFunctions
 
                 Regression(SubArray(OutArray, n21, 10), _
                     SubArray(IOArray, n21, 10), _
-                    TempMArray(n21), _
-                    TempDbmArray(n21), _
-                    OutArray2(n21))
+                    Slopes(n21), _
+                    Intercepts(n21), _
+                    Deviations(n21))
 
-                If OutArray2(n21) < MinDeviation Then
-                    MinDeviation = OutArray2(n21)
+                If Deviations(n21) < MinDeviation Then
+                    MinDeviation = Deviations(n21)
                     m = n21
                 End If
             Next n21
@@ -1168,11 +1162,11 @@ Public Class CMUCalFunctions
             n21 = 10
             Do
                 n21 = n21 + 1
-            Loop Until n21 > 40 OrElse IOArray(n21) < TempDbmArray(m) + TempMArray(m) * OutArray(n21) - 1
+            Loop Until n21 > 40 OrElse IOArray(n21) < Intercepts(m) + Slopes(m) * OutArray(n21) - 1
             ' Valid is True only when the fitted slope lies between 0.8 and 1.2 and a
             ' compression point was found inside the sweep. Otherwise both values become the
             ' failure constant.
-            Valid = TempMArray(m) > 0.8 And TempMArray(m) < 1.2 And n21 < 41
+            Valid = Slopes(m) > 0.8 And Slopes(m) < 1.2 And n21 < 41
             ' The chord through the first point below the line and its predecessor is intersected
             ' with the fitted line lowered by 1 dB: x = (IO(n) - g*Out(n) - b + 1) / (a - g). If
             ' the chord slope equals the fitted slope, this divides by zero and gives Infinity or
@@ -1181,9 +1175,9 @@ Public Class CMUCalFunctions
                 'calculates gain at n21 output level
                 tmp_gain = (IOArray(n21) - IOArray(n21 - 1)) / (OutArray(n21) - OutArray(n21 - 1))
                 'calculates output level at 1 dB compression point
-                tmp_av = (IOArray(n21) - tmp_gain * OutArray(n21) - TempDbmArray(m) + 1) / (TempMArray(m) - tmp_gain)
+                tmp_av = (IOArray(n21) - tmp_gain * OutArray(n21) - Intercepts(m) + 1) / (Slopes(m) - tmp_gain)
                 'calculates input level at 1 dB compression point
-                tmp_gain = TempDbmArray(m) - 1 + TempMArray(m) * tmp_av
+                tmp_gain = Intercepts(m) - 1 + Slopes(m) * tmp_av
 
                 ' tmp_gain now holds the level on the lowered line, not a gain. Example: fitted
                 ' slope 1, intercept 0, with points (4 dBV, 4 dB) and (6 dBV, 4.5 dB). The chord
